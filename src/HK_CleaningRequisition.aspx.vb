@@ -188,9 +188,9 @@ Public Class HK_CleaningRequisition
 
             If txtCleanedBy.Value.Trim().Length > 0 And txtCleanedTime.Value.Trim().Trim.Length > 0 Then
                 With _cReqDto
-                    .cReqNo = hdnreqno.Value.Trim.Replace("'", "''")
+                    .cReqNo = hdnreqno.Value.Trim
                     If txtEmpId.Value.Trim.Length > 0 Then
-                        .sEmpId = hidEmployee.Value.Trim.Replace("'", "''")
+                        .sEmpId = hidEmployee.Value.Trim
                     Else
                         .sEmpId = ""
                         _genFun.RunScript(Me, "ShowError('Warning','Must enter employee....');", True)
@@ -216,7 +216,7 @@ Public Class HK_CleaningRequisition
                         Exit Sub
                     End If
                     If txtCleanedBy.Value.Trim.Length > 0 Then
-                        .sRemarks = txtCleanedBy.Value.Trim.Replace("'", "''")
+                        .sRemarks = txtCleanedBy.Value.Trim
                     Else
                         _genFun.RunScript(Me, "ShowError('Warning','Must enter cleaning time....');", True)
                         _genFun.RunScript(Me, "datepickerSet();", True)
@@ -226,11 +226,11 @@ Public Class HK_CleaningRequisition
                     End If
                     If hidClPlaceMain.Value.Trim.Length > 0 Then
                         If hidClPlaceMain.Value.Trim = "BED" Then
-                            .sbedcode = hidClPlNoMain.Value.Trim.Replace("'", "''")
+                            .sbedcode = hidClPlNoMain.Value.Trim
                             .sCleanedLocation = ""
                         End If
                         If hidClPlaceMain.Value.Trim = "LOC" Then
-                            .sCleanedLocation = hidClPlNoMain.Value.Trim.Replace("'", "''")
+                            .sCleanedLocation = hidClPlNoMain.Value.Trim
                             .sbedcode = ""
                         End If
                     Else
@@ -293,16 +293,16 @@ Public Class HK_CleaningRequisition
             _locCode = paramData("locCode")
 
             With _cReqDto
-                .cReqNo = _reqno.Trim.Replace("'", "''")
-                .sEmpId = _empcode.Trim.Replace("'", "''")
+                .cReqNo = _reqno.Trim
+                .sEmpId = _empcode.Trim
                 .dtCleanedDate = _dtCleaned
-                .sRemarks = _rMark.Trim.Replace("'", "''")
+                .sRemarks = _rMark.Trim
                 If _pLace.Trim.Length > 0 Then
                     If _pLace.Trim = "BED" Then
-                        .sbedcode = _locCode.Trim.Replace("'", "''")
+                        .sbedcode = _locCode.Trim
                         .sCleanedLocation = ""
                     ElseIf _pLace.Trim = "LOC" Then
-                        .sCleanedLocation = _locCode.Trim.Replace("'", "''")
+                        .sCleanedLocation = _locCode.Trim
                         .sbedcode = ""
                     Else
                         _return.Add("STATUS", "0")
@@ -332,9 +332,9 @@ Public Class HK_CleaningRequisition
         Dim _bStatus As Boolean = False
         Try
             With _cReqDto
-                .cReqNo = hdnHoldReqNo.Value.Trim.Replace("'", "''")
+                .cReqNo = hdnHoldReqNo.Value.Trim
                 If txtHoldRemarks.Value.Trim.Length > 0 Then
-                    .sRemarks = txtHoldRemarks.Value.Trim.Replace("'", "''")
+                    .sRemarks = txtHoldRemarks.Value.Trim
                 Else
                     _genFun.RunScript(Me, "ShowError('Warning','Enter Remarks');", True)
                     _genFun.RunScript(Me, "datepickerSet();", True)
@@ -344,7 +344,7 @@ Public Class HK_CleaningRequisition
                     Exit Sub
                 End If
                 If txtHoldEmployee.Value.Trim.Length > 0 Then
-                    .sEmpId = hidEmployee.Value.Trim.Replace("'", "''")
+                    .sEmpId = hidEmployee.Value.Trim
                 Else
                     .sEmpId = ""
                     _genFun.RunScript(Me, "ShowError('Warning','Enter employee');", True)
@@ -355,11 +355,11 @@ Public Class HK_CleaningRequisition
                 End If
                 If hidHoldPlaceMain.Value.Trim.Length > 0 Then
                     If hidHoldPlaceMain.Value.Trim = "BED" Then
-                        .sbedcode = hidHoldPlNoMain.Value.Trim.Replace("'", "''")
+                        .sbedcode = hidHoldPlNoMain.Value.Trim
                         .sCleanedLocation = ""
                     End If
                     If hidHoldPlaceMain.Value.Trim = "LOC" Then
-                        .sCleanedLocation = hidHoldPlNoMain.Value.Trim.Replace("'", "''")
+                        .sCleanedLocation = hidHoldPlNoMain.Value.Trim
                         .sbedcode = ""
                     End If
                 Else

@@ -6,6 +6,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class hk_cleaningrequisition_aspx
         Inherits Global.HK_CleaningRequisition
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Public Sub New()
             MyBase.New()
