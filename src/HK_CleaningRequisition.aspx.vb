@@ -284,6 +284,7 @@ Public Class HK_CleaningRequisition
                 _genFn.ConvertToDate(paramData("cDate").Trim(), _dtCleaned, "dd/MM/yyyy hh:mm tt")
             Else
                 _return.Add("STATUS", "0")
+                Return _return
             End If
 
             _reqno = paramData("reqNo")
@@ -306,9 +307,11 @@ Public Class HK_CleaningRequisition
                         .sbedcode = ""
                     Else
                         _return.Add("STATUS", "0")
+                        Return _return
                     End If
                 Else
                     _return.Add("STATUS", "0")
+                    Return _return
                 End If
                 .cStatus = "C"c
             End With

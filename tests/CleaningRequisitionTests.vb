@@ -65,6 +65,13 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
+    Public Sub Job5_GetSavedWithoutTimeOrPlaceAnswersZeroAndSavesNothing()
+        Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("", "BED"))
+        Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("15/12/2026 10:30 AM", "ROOM"))
+        Assert.Equal("P", Scalar("SELECT REQ_STATUS FROM HK_CLEANING WHERE REQ_NO = 'CR0003'"))
+    End Sub
+
+    <Fact>
     Public Sub Job6_HoldSaveHolds_MissingRemarksWarnAndSaveNothing()
         Dim fields As New Dictionary(Of String, String) From {
             {"hdnHoldReqNo", "CR0005"}, {"txtHoldRemarks", ""}, {"txtHoldEmployee", "Anna"}, {"hidEmployee", "E7"},
