@@ -368,7 +368,7 @@ Public Class HK_CleaningRequisition
                 Else
                     _genFun.RunScript(Me, "ShowError('Error','Location and bed is missing....');", True)
                     _genFun.RunScript(Me, "datepickerSet();", True)
-                    _genFun.RunScript(Me, "ShowPopup();", True)
+                    _genFun.RunScript(Me, "ShowPopupHold();", True)
                     lblHolreqno.InnerText = hdnHoldReqNo.Value.Trim
                     Exit Sub
                 End If

@@ -71,7 +71,7 @@ Namespace ASP
 
         Private Sub BuildHeaderTemplate(ByVal container As Control)
             Dim parser As IParserAccessor = container
-            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                   " & vbCrLf & "                "))
+            parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                   <table id=""tblPendingRequest"">" & vbCrLf & "                                    <tr><th>#</th><th>Date</th><th>Requested By</th><th>Location</th><th>Priority</th><th>Reason</th><th>Remarks</th><th>Status</th><th></th></tr>" & vbCrLf & "                "))
         End Sub
 
         Private Function BuildRowNumberLiteral() As DataBoundLiteralControl
