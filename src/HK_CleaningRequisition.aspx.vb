@@ -142,6 +142,9 @@ Public Class HK_CleaningRequisition
                 End If
                 rptPendingRequest.DataSource = PendRq.Select(builder.ToString, "PRIORITY,REQ_DATE DESC")
                 rptPendingRequest.DataBind()
+            Else
+                rptPendingRequest.DataSource = PendRq
+                rptPendingRequest.DataBind()
             End If
             divNotReady.InnerText = CStr(PendRq.Select("CURRENTSTATUS='N'").Count())
             divFumigation.InnerText = CStr(PendRq.Select("CURRENTSTATUS='F'").Count())
@@ -281,7 +284,10 @@ Public Class HK_CleaningRequisition
 
         Try
             If Not String.IsNullOrEmpty(paramData("cDate").Trim()) Then
-                _genFn.ConvertToDate(paramData("cDate").Trim(), _dtCleaned, "dd/MM/yyyy hh:mm tt")
+                If Not _genFn.ConvertToDate(paramData("cDate").Trim(), _dtCleaned, "dd/MM/yyyy hh:mm tt") Then
+                    _return.Add("STATUS", "0")
+                    Return _return
+                End If
             Else
                 _return.Add("STATUS", "0")
                 Return _return
@@ -388,6 +394,7 @@ Public Class HK_CleaningRequisition
             End If
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Warning','Failed to Hold');", True)
         End Try
     End Sub
 

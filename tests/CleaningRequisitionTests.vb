@@ -40,7 +40,7 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job4_SaveMarksCleaned_MissingOrBadFieldsWarnAndSaveNothing()
+    Public Sub Job4_SaveMarksCleaned_MissingOrBadFieldsWarnAndSaveNothing_LastOneEmptiesTheList()
         Dim fields As New Dictionary(Of String, String) From {
             {"hdnreqno", "CR0004"}, {"txtCleanedBy", "O'Brien mopped"}, {"txtEmpId", "Anna"}, {"hidEmployee", "E7"},
             {"txtCleanedTime", "15/12/2026 09:05 PM"}, {"hidClPlaceMain", "BED"}, {"hidClPlNoMain", "WB04"}}
@@ -56,6 +56,9 @@ Public Class CleaningRequisitionTests
         Assert.Contains("Data saved successfully", html)
         Assert.DoesNotContain("CR0004", ReqNos(html))
         Assert.Equal("C|2026-12-15 21:05|E7|O'Brien mopped|WB04", Scalar("SELECT CONCAT_WS('|', REQ_STATUS, TO_CHAR(CLEANED_DATE, 'YYYY-MM-DD HH24:MI'), CLEANED_EMPID, CLEANED_REMARKS, CLEANED_BEDCODE) FROM HK_CLEANING WHERE REQ_NO = 'CR0004'"))
+        RunSql("UPDATE HK_CLEANING SET REQ_STATUS = 'C' WHERE REQ_NO <> 'CR0001'")
+        fields("hdnreqno") = "CR0001"
+        Assert.Empty(ReqNos(PostBack(html, "btnSave", "radTotal", fields)))
     End Sub
 
     <Fact>
@@ -65,8 +68,9 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job5_GetSavedWithoutTimeOrPlaceAnswersZeroAndSavesNothing()
+    Public Sub Job5_GetSavedWithoutValidTimeOrPlaceAnswersZeroAndSavesNothing()
         Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("", "BED"))
+        Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("2026-12-15 10:30", "LOC"))
         Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("15/12/2026 10:30 AM", "ROOM"))
         Assert.Equal("P", Scalar("SELECT REQ_STATUS FROM HK_CLEANING WHERE REQ_NO = 'CR0003'"))
     End Sub

@@ -208,9 +208,9 @@ Namespace ASP
             literal.SetDataBoundString(4, Convert.ToString(IIf(item.DataItem("CURRENTSTATUS") = "G", "display:block;cursor: pointer", "display:none;cursor: pointer"), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(5, Convert.ToString(IIf(item.DataItem("CURRENTSTATUS") = "I", "display:block;cursor: pointer", "display:none;cursor: pointer"), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(6, Convert.ToString(Me.DateNullCheck(item.DataItem("reqdatestatus")), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(7, Convert.ToString(Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture), CultureInfo.CurrentCulture))
+            literal.SetDataBoundString(7, Convert.ToString(If(IsDBNull(item.DataItem("reqdatestatus")), "", Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture)), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(8, Convert.ToString(Me.DateNullCheck(item.DataItem("reqdatestatus")), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(9, Convert.ToString(Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture), CultureInfo.CurrentCulture))
+            literal.SetDataBoundString(9, Convert.ToString(If(IsDBNull(item.DataItem("reqdatestatus")), "", Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture)), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(10, Convert.ToString(IIf(item.DataItem("Status").ToString() = "Hold", "disabled='disabled'", ""), CultureInfo.CurrentCulture))
         End Sub
 
