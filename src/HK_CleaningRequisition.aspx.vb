@@ -57,7 +57,6 @@ Public Class HK_CleaningRequisition
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            Dim genClass As New GenFunction
             _genFun.RunScript(Me, "$('#lblShowEmp').css('display', 'none');", True)
             _genFun.RunScript(Me, "$('#cmbNursingStation').css('display','none');", True)
             _genFun.RunScript(Me, "$('#lblNS').css('display','none');", True)
@@ -80,7 +79,7 @@ Public Class HK_CleaningRequisition
             End If
             _genFun.RunScript(Me, "$('#divLeftMenu').css('display','none');", True)
             _genFun.RunScript(Me, "SetDatatable();", False)
-            genClass.CheckSession()
+            _genFun.CheckSession()
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
@@ -176,8 +175,7 @@ Public Class HK_CleaningRequisition
         If IsDBNull(ObjDate) Then
             Return ""
         End If
-        Dim genClass As New GenFunction
-        Return genClass.GetDateString(CDate(ObjDate), "dd/MM/yyyy")
+        Return _genFun.GetDateString(CDate(ObjDate), "dd/MM/yyyy")
     End Function
     Protected Sub btnShow_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShow.ServerClick
         FillRepeater()
@@ -189,7 +187,7 @@ Public Class HK_CleaningRequisition
         Dim _bStatus As Boolean = False
         Try
 
-            If txtCleanedBy.Value.Trim().Length > 0 And txtCleanedTime.Value.Trim().Trim.Length > 0 Then
+            If txtCleanedBy.Value.Trim().Length > 0 And txtCleanedTime.Value.Trim().Length > 0 Then
                 With _cReqDto
                     .cReqNo = hdnreqno.Value.Trim
                     If txtEmpId.Value.Trim.Length > 0 Then
