@@ -101,7 +101,7 @@ Namespace ASP
         Public Sub LblReqDate_DataBinding(ByVal sender As Object, ByVal e As EventArgs)
             Dim lbl As Label = CType(sender, Label)
             Dim item As RepeaterItem = CType(lbl.BindingContainer, RepeaterItem)
-            lbl.Text = Convert.ToString(Me.DateNullCheck(item.DataItem("REQ_DATE")), CultureInfo.CurrentCulture)
+            lbl.Text = Me.DateNullCheck(item.DataItem("REQ_DATE"))
         End Sub
 
         Private Function BuildLblUserName() As Label
@@ -207,10 +207,10 @@ Namespace ASP
             literal.SetDataBoundString(3, Convert.ToString(IIf(item.DataItem("CURRENTSTATUS") = "R", "display:block;cursor: pointer", "display:none;cursor: pointer"), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(4, Convert.ToString(IIf(item.DataItem("CURRENTSTATUS") = "G", "display:block;cursor: pointer", "display:none;cursor: pointer"), CultureInfo.CurrentCulture))
             literal.SetDataBoundString(5, Convert.ToString(IIf(item.DataItem("CURRENTSTATUS") = "I", "display:block;cursor: pointer", "display:none;cursor: pointer"), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(6, Convert.ToString(Me.DateNullCheck(item.DataItem("reqdatestatus")), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(7, Convert.ToString(If(IsDBNull(item.DataItem("reqdatestatus")), "", Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture)), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(8, Convert.ToString(Me.DateNullCheck(item.DataItem("reqdatestatus")), CultureInfo.CurrentCulture))
-            literal.SetDataBoundString(9, Convert.ToString(If(IsDBNull(item.DataItem("reqdatestatus")), "", Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture)), CultureInfo.CurrentCulture))
+            literal.SetDataBoundString(6, Me.DateNullCheck(item.DataItem("reqdatestatus")))
+            literal.SetDataBoundString(7, If(IsDBNull(item.DataItem("reqdatestatus")), "", Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture)))
+            literal.SetDataBoundString(8, Me.DateNullCheck(item.DataItem("reqdatestatus")))
+            literal.SetDataBoundString(9, If(IsDBNull(item.DataItem("reqdatestatus")), "", Convert.ToDateTime(item.DataItem("reqdatestatus").addMinutes(1)).ToString("hh:mm tt", CultureInfo.InvariantCulture)))
             literal.SetDataBoundString(10, Convert.ToString(IIf(item.DataItem("Status").ToString() = "Hold", "disabled='disabled'", ""), CultureInfo.CurrentCulture))
         End Sub
 
@@ -260,9 +260,8 @@ Namespace ASP
         End Sub
 
         Private Sub BuildItemTemplate(ByVal container As Control)
-            Dim rowNumber As DataBoundLiteralControl = BuildRowNumberLiteral()
             Dim parser As IParserAccessor = container
-            parser.AddParsedSubObject(rowNumber)
+            parser.AddParsedSubObject(BuildRowNumberLiteral())
             parser.AddParsedSubObject(BuildLblReqDate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td style=""text-align:left"">" & vbCrLf & "                                                "))
             parser.AddParsedSubObject(BuildLblUserName())
