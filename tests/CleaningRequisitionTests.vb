@@ -13,7 +13,7 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job1_UnsignedVisitIsSentToSignIn_SignedVisitOpensThePage()
+    Public Sub UnsignedVisitIsSentToSignIn_SignedVisitOpensThePage()
         Dim unsigned As New HttpClient(New HttpClientHandler With {.AllowAutoRedirect = False})
         Dim answer As HttpResponseMessage = unsigned.GetAsync(PageUrl).Result
         Assert.Equal(Net.HttpStatusCode.Found, answer.StatusCode)
@@ -22,7 +22,7 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job2_ListsPendingAndHeldByPriorityThenNewest_CountsEachStatus()
+    Public Sub ListsPendingAndHeldByPriorityThenNewest_CountsEachStatus()
         Dim html As String = SignIn()
         Assert.Equal({"CR0003", "CR0002", "CR0007", "CR0006", "CR0005", "CR0004", "CR0001"}, ReqNos(html))
         For Each tile In {"Requested:2", "NotReady:1", "Fumigation:1", "Renovation:1", "Fogging:1", "Maintenance:1", "total:7"}
@@ -33,14 +33,14 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job3_TileShowsOnlyItsStatus()
+    Public Sub TileShowsOnlyItsStatus()
         Dim html As String = PostBack(SignIn(), "btnShow", "radNotReady", New Dictionary(Of String, String))
         Assert.Equal({"CR0002"}, ReqNos(html))
         Assert.Contains("$('.NotReady_c').addClass('SummaryActive');", html)
     End Sub
 
     <Fact>
-    Public Sub Job4_SaveMarksCleaned_MissingOrBadFieldsWarnAndSaveNothing_LastOneEmptiesTheList()
+    Public Sub SaveMarksCleaned_MissingOrBadFieldsWarnAndSaveNothing_LastOneEmptiesTheList()
         Dim fields As New Dictionary(Of String, String) From {
             {"hdnreqno", "CR0004"}, {"txtCleanedBy", "O'Brien mopped"}, {"txtEmpId", "Anna"}, {"hidEmployee", "E7"},
             {"txtCleanedTime", "15/12/2026 09:05 PM"}, {"hidClPlaceMain", "BED"}, {"hidClPlNoMain", "WB04"}}
@@ -62,13 +62,13 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job5_GetSavedMarksCleaned()
+    Public Sub GetSavedMarksCleaned()
         Assert.Equal("{""d"":{""STATUS"":""1""}}", GetSaved("15/12/2026 10:30 AM", "LOC"))
         Assert.Equal("C|ISO1", Scalar("SELECT CONCAT_WS('|', REQ_STATUS, CLEANED_LOCATION) FROM HK_CLEANING WHERE REQ_NO = 'CR0003'"))
     End Sub
 
     <Fact>
-    Public Sub Job5_GetSavedWithoutValidTimeOrPlaceAnswersZeroAndSavesNothing()
+    Public Sub GetSavedWithoutValidTimeOrPlaceAnswersZeroAndSavesNothing()
         Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("", "BED"))
         Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("2026-12-15 10:30", "LOC"))
         Assert.Equal("{""d"":{""STATUS"":""0""}}", GetSaved("15/12/2026 10:30 AM", "ROOM"))
@@ -76,7 +76,7 @@ Public Class CleaningRequisitionTests
     End Sub
 
     <Fact>
-    Public Sub Job6_HoldSaveHolds_MissingRemarksWarnAndSaveNothing()
+    Public Sub HoldSaveHolds_MissingRemarksWarnAndSaveNothing()
         Dim fields As New Dictionary(Of String, String) From {
             {"hdnHoldReqNo", "CR0005"}, {"txtHoldRemarks", ""}, {"txtHoldEmployee", "Anna"}, {"hidEmployee", "E7"},
             {"hidHoldPlaceMain", "LOC"}, {"hidHoldPlNoMain", "OT2"}}
